@@ -30,6 +30,13 @@ Public Class PictureList
             Return DirectCast(PictureAry.Item(index), PictureItem)
         End Get
     End Property
+    ''' <summary>Items(index)と同じ要素を返す既定のプロパティ</summary>
+    <System.Xml.Serialization.XmlIgnore()> _
+    Default Public ReadOnly Property Item(ByVal index As Integer) As PictureItem
+        Get
+            Return Me.Items(index)
+        End Get
+    End Property
     Private AllShowCount As Integer 'すべてのファイル数
 
     Private pShowedCount As Integer

@@ -46,6 +46,24 @@ Public Class frmList
         frmMain.cmnuList.Checked = False
     End Sub
 
+    Private Sub frmMain_Resize(ByVal sender As Object, ByVal e As System.EventArgs)
+        '通常表示の時だけ大きさを記録する
+        If Me.WindowState = FormWindowState.Normal Then
+            clsSettings.ListSize = Me.Size
+        End If
+
+        'パネル作成後ならパネルを並べ直す
+        If PanelInit Then
+            Panel_Move()
+        End If
+    End Sub
+
+    Private Sub frmList_Move(ByVal sender As Object, ByVal e As System.EventArgs)
+        If Me.WindowState = FormWindowState.Normal Then
+            clsSettings.ListLocation = Me.Location
+        End If
+    End Sub
+
     Public Sub Panel_Init()
         Me.BackColor = Color.FromArgb(clsSettings.BackColor)
         pictGift.BackColor = Me.BackColor

@@ -83,6 +83,60 @@ Public Class frmMain
 
     End Sub
 
+    Private Sub frmMain_Resize(ByVal sender As Object, ByVal e As System.EventArgs)
+        '読込後の通常表示の時だけ大きさを記録する(作成中の値で設定を上書きしない)
+        If Me.Created AndAlso Me.WindowState = FormWindowState.Normal Then
+            clsSettings.MainSize = Me.Size
+        End If
+
+        '表示中の写真を新しい大きさに合わせる
+        Scalling(Picture, 1, False)
+        pctMain.Invalidate()
+    End Sub
+
+    Private Sub frmMain_Move(ByVal sender As Object, ByVal e As System.EventArgs)
+        If Me.Created AndAlso Me.WindowState = FormWindowState.Normal Then
+            clsSettings.MainLocation = Me.Location
+        End If
+    End Sub
+
+    ''' <summary>スタートボタンに色と形の設定を反映する</summary>
+    Private Sub btnStart_SettingChange()
+        Dim path As New Drawing2D.GraphicsPath
+        Dim w As Integer = btnStart.Width
+        Dim h As Integer = btnStart.Height
+
+        With btnStart
+            '表示中に形を変えると前の形が残るので、一度隠してから描き直させる
+            .Visible = False
+            .BackColor = Color.FromArgb(clsSettings.ButtonColor)
+            .ForeColor = SystemColors.ControlText
+            .FlatStyle = FlatStyle.Standard
+
+            Select Case clsSettings.ButtonForm
+                Case AppSettings.FormType.Ellipse
+                    path.AddEllipse(0, 0, w, h)
+                    .Region = New Region(path)
+                Case AppSettings.FormType.Heart
+                    path.AddArc(0, 0, w \ 2, h \ 2, 150, 210)
+                    path.AddArc(w \ 2, 0, w \ 2, h \ 2, 180, 210)
+                    path.AddLine(path.GetLastPoint, New PointF(w / 2, h))
+                    path.CloseFigure()
+                    .Region = New Region(path)
+                Case AppSettings.FormType.Strings
+                    '文字だけを表示する
+                    .Region = Nothing
+                    .FlatStyle = FlatStyle.Flat
+                    .FlatAppearance.BorderSize = 0
+                    .BackColor = Me.BackColor
+                    .ForeColor = Color.FromArgb(clsSettings.ButtonColor)
+                Case Else
+                    .Region = Nothing
+            End Select
+            .Visible = True
+        End With
+    End Sub
+
 
 #End Region
 
