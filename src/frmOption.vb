@@ -280,8 +280,8 @@ Public Class frmOption
         Dim status As New StringBuilder(" ", 20)
 
         ' While the polling loop below runs, DoEvents lets a second click re-enter here. That call
-        ' sees "playing" and closes the alias. The outer loop's next status query then fails, so
-        ' it ends and its Finally closes again.
+        ' sees "playing" and closes the alias. The outer loop's next status query then fails and
+        ' leaves its emptied answer empty, so it ends and its Finally closes again.
         mciSendString("status " & aliasName & " mode", status, status.Capacity, IntPtr.Zero)
         If status.ToString = "playing" Then
             mciSendString("close " & aliasName, Nothing, 0, IntPtr.Zero)
@@ -298,6 +298,7 @@ Public Class frmOption
                 Do
                     System.Threading.Thread.Sleep(50)
                     Application.DoEvents()
+                    status.Length = 0
                     mciSendString("status " & aliasName & " mode", status, status.Capacity, IntPtr.Zero)
                 Loop While status.ToString = "playing"
             Catch ex As Exception

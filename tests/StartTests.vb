@@ -5,9 +5,8 @@ Public Class StartTests
     <Fact>
     Public Sub StartShowsFolderAndStartStopsOnOneOfItsPhotos()
         Dim folder As String = MakePhotos("start", "alpha", "beta", "gamma")
-        Dim settingsPath As String = Path.Combine(Path.GetDirectoryName(GetType(frmMain).Assembly.Location), "ObleZa_Setting.xml")
+        Dim settingsPath As String = Path.Combine(ExeFolder, "ObleZa_Setting.xml")
         Dim shipped As Byte() = File.ReadAllBytes(settingsPath)
-        Dim failure As Exception = Nothing
         Dim title As String = Nothing, count As Integer, shownName As String = Nothing, picked As String = Nothing
 
         Try
@@ -19,29 +18,18 @@ Public Class StartTests
             s.ShuffleSpeed = 10
             s.WriteXml(settingsPath)
 
-            Dim atShown As New Timer With {.Interval = 200}
-            AddHandler atShown.Tick,
-                Sub()
-                    Dim main As frmMain = Application.OpenForms.OfType(Of frmMain).FirstOrDefault()
-                    'Load sets the title last
-                    If main Is Nothing OrElse main.Text = "" Then Return
-                    atShown.Stop()
-                    Try
+            Dim boxes = ClosingMessageBoxes(
+                Sub() OnForm(Of frmMain)(
+                    Sub() ObleZa.My.MyApplication.Main(New String() {}),
+                    Sub(main)
                         title = main.Text
                         count = main.pctList.Items.Count
                         main.btnStart.PerformClick()
                         shownName = main.lblImgName.Text
                         picked = main.pctList(main.pctList.ShowedList(0)).FileName
                         main.Close()
-                    Catch ex As Exception
-                        failure = ex
-                        Application.Exit()
-                    End Try
-                End Sub
-            atShown.Start()
-            Dim boxes = ClosingMessageBoxes(Sub() ObleZa.My.MyApplication.Main(New String() {}))
+                    End Sub))
 
-            If failure IsNot Nothing Then Throw failure
             Assert.Empty(boxes)
             Assert.Equal("ObleZa  v1.0.0", title)
             Assert.Equal(3, count)
