@@ -81,6 +81,12 @@ Module Helpers
         If failure IsNot Nothing Then ExceptionDispatchInfo.Capture(failure).Throw()
     End Sub
 
+    ''' <summary>Raises PreviewKeyDown on the control, the first event of a key pressed on it.</summary>
+    Sub PressKey(target As Control, key As Keys)
+        GetType(Control).GetMethod("OnPreviewKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).
+            Invoke(target, {New PreviewKeyDownEventArgs(key)})
+    End Sub
+
     ''' <summary>
     ''' Runs action and closes every message box that opens meanwhile; their captions are
     ''' returned.
