@@ -72,9 +72,10 @@ Public Class PictureList
     ''' <summary>ShowedListに配列インデックスを追加し、項目の表示状態を変更する</summary>
     Public WriteOnly Property ShowedItem() As Integer
         Set(ByVal value As Integer)
-            ' No bounds or duplicate check: a repeated index is counted again, and more calls than
-            ' AllShowCount run past pShowedList.
+            ' No duplicate check: a repeated index is counted again. Once pShowedList is full it
+            ' grows by one, so draws past AllShowCount are recorded too.
             Me.Items(value).Show = True 'Showフィールドを設定
+            If Me.ShowedCount >= pShowedList.Length Then ReDim Preserve pShowedList(Me.ShowedCount)
             pShowedList(Me.ShowedCount) = value
             pShowedCount += 1 'ShowedCountフィールドをインクリメント
         End Set

@@ -78,6 +78,30 @@ Public Class JobTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub WithPhotosAllowedAgainStartGoesOnPastTheLastPhoto()
+        Dim main As frmMain = ShowMain(
+            Sub(s)
+                s.PictureFolder = MakePhotos("again", "a", "b")
+                s.OneTime = False
+                s.ShowName = True
+                s.ShuffleSpeed = 10
+            End Sub)
+        Try
+            Dim boxes = ClosingMessageBoxes(
+                Sub()
+                    For i As Integer = 1 To 3
+                        main.btnStart.PerformClick()
+                    Next
+                End Sub)
+            Assert.Empty(boxes)
+            Assert.Equal(3, main.pctList.ShowedCount)
+            Assert.Equal(Drawn(main)(2), main.lblImgName.Text)
+        Finally
+            main.Close()
+        End Try
+    End Sub
+
     <Theory>
     <InlineData(True)>
     <InlineData(False)>
