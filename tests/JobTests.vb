@@ -53,9 +53,10 @@ Public Class JobTests
                 s.PictureFolder = folder
                 s.FakePictureFolder = decoys
                 s.GroomPicture = Path.Combine(folder, "groom.png")
-                s.GroomNum = 2
+                'turns 0 and 1: at a later turn a random draw may have taken the photo already
+                s.GroomNum = 1
                 s.BridePicture = Path.Combine(folder, "bride.png")
-                s.BrideNum = 3
+                s.BrideNum = 1
                 s.OneTime = True
                 s.ShuffleSpeed = 10
             End Sub)
