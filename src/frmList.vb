@@ -183,7 +183,7 @@ Public Class frmList
         FontSize = Convert.ToSingle((TempWidth * 0.5) / (Count))
         If TempHeight * 0.5F < FontSize Then FontSize = TempHeight * 0.5F
 
-        If FontSize < 0 Then FontSize = 0.1F
+        If FontSize <= 0 Then FontSize = 0.1F
 
         '処理開始
         ListIndex = ListCount - 1
@@ -205,6 +205,7 @@ Public Class frmList
                     If IO.File.Exists(tempFileName) Then
                         tempImage = Image.FromFile(tempFileName)
                         .Image = New Bitmap(tempImage, Scalling(tempImage, New Size(.Width, .Height)))
+                        tempImage.Dispose()
 
                         If clsSettings.ShowName Then
                             .Text = IO.Path.GetFileNameWithoutExtension(tempFileName)
@@ -315,12 +316,15 @@ Public Class frmList
     'フォントサイズ調整
     Private Sub FontSizeMente(ByVal text As String, ByRef font As Font, ByVal btn As Button)
         ' Shrinks the font in 0.5 pt steps until the text fits the button with 20 px to spare on
-        ' each axis. Because the caller passes a Font property ByRef, VB writes the shrunk font
-        ' back to that property on return.
+        ' each axis, or the size is down to 0.5 pt. Because the caller passes a Font property
+        ' ByRef, VB writes the shrunk font back to that property on return.
         Do
-            Dim ftSize As SizeF = btn.CreateGraphics.MeasureString(text, font)
+            Dim ftSize As SizeF
+            Using gr As Graphics = btn.CreateGraphics
+                ftSize = gr.MeasureString(text, font)
+            End Using
 
-            If ftSize.Width < btn.Width - 20 AndAlso ftSize.Height < btn.Height - 20 Then Exit Do
+            If (ftSize.Width < btn.Width - 20 AndAlso ftSize.Height < btn.Height - 20) OrElse font.Size <= 0.5F Then Exit Do
 
             font = New Font(font.FontFamily, font.Size - 0.5F, font.Style)
         Loop
@@ -346,6 +350,7 @@ Public Class frmList
 
         gr = pictGift.CreateGraphics
         gr.Clear(pictGift.BackColor)
+        gr.Dispose()
 
         pnlGift.Size = btn.Size
         pnlGift.Location = btn.Location
@@ -399,12 +404,13 @@ Public Class frmList
         Dim sf As StringFormat
         Dim rc As Rectangle
 
-        ' Starts at 80 pt and shrinks in the same way as FontSizeMente. With no image the name is
-        ' drawn at twice that size in the middle, otherwise along the bottom over the image.
+        ' Starts at 80 pt and shrinks in the same way as FontSizeMente, down to 0.5 pt at least.
+        ' With no image the name is drawn at twice that size in the middle, otherwise along the
+        ' bottom over the image.
         Do
-            Dim ftSize As SizeF = pictGift.CreateGraphics.MeasureString(GiftName, fnt)
+            Dim ftSize As SizeF = e.Graphics.MeasureString(GiftName, fnt)
 
-            If ftSize.Width < pictGift.Width - 20 AndAlso ftSize.Height < pictGift.Height - 20 Then Exit Do
+            If (ftSize.Width < pictGift.Width - 20 AndAlso ftSize.Height < pictGift.Height - 20) OrElse fnt.Size <= 0.5F Then Exit Do
 
             fnt = New Font(fnt.FontFamily, fnt.Size - 0.5F, fnt.Style)
         Loop
@@ -460,6 +466,7 @@ Public Class frmList
         Try
             ' A missing or unreadable file leaves GiftImage as Nothing, and the click then shows
             ' the name alone.
+            If GiftImage IsNot Nothing Then GiftImage.Dispose()
             If IO.File.Exists(File) Then
                 GiftImage = Image.FromFile(File)
                 Call Scalling(GiftImage)
@@ -512,7 +519,8 @@ Public Class frmList
             NewSize = New Size(Convert.ToInt32(img.Width / ratioX), Convert.ToInt32(img.Height / ratioX))
         End If
 
-        Return NewSize
+        ' A bitmap needs at least one pixel each way, also for a tile too small to show the image.
+        Return New Size(Math.Max(NewSize.Width, 1), Math.Max(NewSize.Height, 1))
     End Function
 
     Private Sub btnPanels_PreviewKeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PreviewKeyDownEventArgs)
@@ -618,7 +626,7 @@ Public Class frmList
                     Do
                         Application.DoEvents()
                         Threading.Thread.Sleep(10)
-                    Loop While KeyWaitTime >= Environment.TickCount
+                    Loop While KeyWaitTime <> 0 AndAlso KeyWaitTime >= Environment.TickCount
                     Call PanelNumberEnter()
                 Else
                     KeyWaitTime = Environment.TickCount + KeyDelayTime

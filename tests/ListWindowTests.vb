@@ -116,6 +116,12 @@ Public Class ListWindowTests
             add(1)
             ListWindow.Size = New Size(700, 500)
             Assert.Equal(Tuple.Create(4, 3), grid())
+            'a window too small for any text still lays out its tiles and opens and paints a photo
+            ListWindow.Size = New Size(120, 40)
+            Assert.Equal(10, Tiles().Count)
+            Tile(1).PerformClick()
+            ListWindow.pictGift.Refresh()
+            Assert.True(ListWindow.pnlGift.Visible)
         Finally
             ListWindow.Close()
             main.Close()
