@@ -572,12 +572,15 @@ Public Class frmMain
 
     Private Sub PictureSet(ByVal File As String, Optional ByVal scale As Single = 1, Optional ByVal rand As Boolean = False)
         Try
-            ' A missing file leaves Picture and Rect as they were.
+            ' A missing file leaves Picture and Rect as they were; an unreadable one leaves no
+            ' picture, so the one before it is not shown in its place.
             If IO.File.Exists(File) Then
+                If Picture IsNot Nothing Then Picture.Dispose()
                 Picture = Image.FromFile(File)
                 Scalling(Picture, scale, rand)
             End If
         Catch ex As Exception
+            Picture = Nothing
         End Try
 
     End Sub
@@ -612,10 +615,11 @@ Public Class frmMain
 
         If rand Then
             Dim r As New Random
-            ' Next needs an upper bound of at least 0. Under Zoom the 0.9 scale leaves a margin: a
-            ' 4:3 photo in a 640x480 box becomes 576x432, so X falls in 0..63.
-            Rect.X = r.Next(0, pctMain.Width - Rect.Width)
-            Rect.Y = r.Next(0, pctMain.Height - Rect.Height)
+            ' Next needs an upper bound of at least 0, so a picture larger than the box starts at
+            ' 0. Under Zoom the 0.9 scale leaves a margin: a 4:3 photo in a 640x480 box becomes
+            ' 576x432, so X falls in 0..63.
+            Rect.X = r.Next(0, Math.Max(0, pctMain.Width - Rect.Width))
+            Rect.Y = r.Next(0, Math.Max(0, pctMain.Height - Rect.Height))
 
         Else
             Rect.X = CInt((pctMain.Width - Rect.Width) / 2)
@@ -821,7 +825,7 @@ Public Class frmMain
 
                 End Select
 
-                g.DrawImage(Picture, SlipRect)
+                If Picture IsNot Nothing Then g.DrawImage(Picture, SlipRect)
 
 
                 Gain -= 1
@@ -831,6 +835,7 @@ Public Class frmMain
             Loop While Gain >= -3
 
         End Using
+        Brush.Dispose()
 
     End Sub
 

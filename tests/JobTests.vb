@@ -89,15 +89,21 @@ Public Class JobTests
                 s.ShuffleSpeed = 10
             End Sub)
         Try
+            Dim picture As Reflection.FieldInfo = GetType(frmMain).GetField("Picture", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+            Dim shown As New List(Of Image)
             Dim boxes = ClosingMessageBoxes(
                 Sub()
                     For i As Integer = 1 To 3
                         main.btnStart.PerformClick()
+                        shown.Add(CType(picture.GetValue(main), Image))
                     Next
                 End Sub)
             Assert.Empty(boxes)
             Assert.Equal(3, main.pctList.ShowedCount)
             Assert.Equal(Drawn(main)(2), main.lblImgName.Text)
+            'each photo is let go once the next is loaded; the last stays shown
+            Assert.Throws(Of ArgumentException)(Function() shown(0).Width)
+            Assert.Equal(80, shown(2).Width)
         Finally
             main.Close()
         End Try
