@@ -233,7 +233,10 @@ Public Class PictureList
             For Each sPattern As String In searchPattern
                 '目的のファイルを取得
                 tempList = IO.Directory.GetFiles(folder, sPattern)
-                files.AddRange(tempList)
+                ' "*.tif" also finds ".tiff" files, which "*.tiff" finds again; each is kept once.
+                For Each tempFile As String In tempList
+                    If Not files.Contains(tempFile) Then files.Add(tempFile)
+                Next
             Next
             If subFolder Then
                 'サブフォルダを格納する変数

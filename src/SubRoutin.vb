@@ -59,7 +59,9 @@ Module SubRoutin
             Dim dlg As New PrintPreviewDialog
             dlg.Document = pdi
             dlg.ShowDialog()
+            dlg.Dispose()
         End If
+        PrintImage.Dispose()
 
 
     End Sub
@@ -173,7 +175,7 @@ Module SubRoutin
                 subText = orgText.Substring(targetPos + 7, endPos - targetPos - 7)
                 If IsNumeric(subText) Then
                     subText = orgText.Substring(0, targetPos) _
-                                    & Date.Today.AddDays(Convert.ToInt32(subText)).ToString("yyyy/MM/dd") _
+                                    & Date.Today.AddDays(CInt(subText)).ToString("yyyy/MM/dd") _
                                     & orgText.Substring(endPos + 1)
                     orgText = subText
                 End If
@@ -184,7 +186,7 @@ Module SubRoutin
                 subText = orgText.Substring(targetPos + 7, endPos - targetPos - 7)
                 If IsNumeric(subText) Then
                     subText = orgText.Substring(0, targetPos) _
-                                    & Date.Today.AddDays(-Convert.ToInt32(subText)).ToString("yyyy/MM/dd") _
+                                    & Date.Today.AddDays(-CInt(subText)).ToString("yyyy/MM/dd") _
                                     & orgText.Substring(endPos + 1)
                     orgText = subText
                 End If
