@@ -736,8 +736,10 @@ Public Class frmMain
     ''' <param name="NewPictureName">次の写真</param>
     ''' <remarks></remarks>
     Private Sub SlipImage(ByVal NewPictureName As String)
-        ' With no current picture nothing is drawn and Picture is not replaced.
+        ' With no current picture nothing slides: the new one is only loaded, and the Invalidate
+        ' after the slip paints it.
         If Picture Is Nothing Then
+            Call PictureSet(NewPictureName)
             Return
         End If
 
