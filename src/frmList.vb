@@ -25,11 +25,11 @@ Public Class frmList
     Public Sub New()
         InitializeComponent()
 
-        AddHandler Me.Resize, AddressOf frmMain_Resize
+        AddHandler Me.Resize, AddressOf frmList_Resize
         AddHandler Me.Move, AddressOf frmList_Move
     End Sub
 
-    Private Sub frmMain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmList_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Panel_Init()
 
         ' Applies the saved top-most setting through the menu handler. The item starts unchecked,
@@ -46,7 +46,7 @@ Public Class frmList
         frmMain.cmnuList.Checked = False
     End Sub
 
-    Private Sub frmMain_Resize(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmList_Resize(ByVal sender As Object, ByVal e As System.EventArgs)
         '通常表示の時だけ大きさを記録する
         If Me.WindowState = FormWindowState.Normal Then
             clsSettings.ListSize = Me.Size
