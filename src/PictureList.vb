@@ -139,7 +139,7 @@ Public Class PictureList
         AllShowCount = 0
 
         Dim AllFiles As New ArrayList
-        Call GetAllFiles(PictureFolder, "*.jpg;*.jpeg;*.png;*.gif;*.bmp;*.tif;*.tiff".Split(New Char() {";"c}), AllFiles, SubFolder)
+        Call GetAllFiles(PictureFolder, SearchList.Split(New Char() {";"c}), AllFiles, SubFolder)
 
         Cursor.Current = Cursors.Default
 
@@ -169,7 +169,7 @@ Public Class PictureList
                 'サブフォルダ扱いでない、またはメクラフォルダが写真フォルダ配下にない場合
                 'メクラフォルダ内のファイル名を取得
                 AllFiles.Clear()
-                Call GetAllFiles(FakeFolder, "*.jpg;*.jpeg;*.png;*.gif;*.bmp;*.tif;*.tiff".Split(New Char() {";"c}), AllFiles, False)
+                Call GetAllFiles(FakeFolder, SearchList.Split(New Char() {";"c}), AllFiles, False)
 
                 Cursor.Current = Cursors.Default
 

@@ -200,7 +200,7 @@ Public Class frmOption
         Using FileDialog As New OpenFileDialog
             With FileDialog
                 .FileName = Me.txtGroom.Text
-                .Filter = "画像ファイル|*.jpg;*.jpeg;*.png;*.gif;*.bmp;*.tif;*.tiff"
+                .Filter = "画像ファイル|" & SearchList
                 .InitialDirectory = Me.txtFolder.Text
                 If .ShowDialog() = Windows.Forms.DialogResult.OK Then
                     Me.txtGroom.Text = .FileName
@@ -213,7 +213,7 @@ Public Class frmOption
         Using FileDialog As New OpenFileDialog
             With FileDialog
                 .FileName = Me.txtBride.Text
-                .Filter = "画像ファイル|*.jpg;*.jpeg;*.png;*.gif;*.bmp;*.tif;*.tiff"
+                .Filter = "画像ファイル|" & SearchList
                 .InitialDirectory = Me.txtFolder.Text
                 If .ShowDialog() = Windows.Forms.DialogResult.OK Then
                     Me.txtBride.Text = .FileName
