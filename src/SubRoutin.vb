@@ -69,12 +69,10 @@ Module SubRoutin
     Private Sub pdi_PrintPage(ByVal sender As Object, ByVal e As PrintPageEventArgs)
         Dim g As Graphics
         Dim picRect As Rectangle
-        Dim txtRect As Rectangle
         Dim bmpPrint As Bitmap
         Dim txt As String
 
         Dim marginBounds As Rectangle = e.MarginBounds
-        Dim rectHadder As Rectangle
         Dim rectFooter As Rectangle
 
         txt = PrintText

@@ -378,8 +378,8 @@ Public Class frmList
         Else
             pnlGift.Top = 0
             pnlGift.Left = 0
-            pnlGift.Width = Convert.ToInt32(pnlMain.Width)
-            pnlGift.Height = Convert.ToInt32(pnlMain.Height)
+            pnlGift.Width = pnlMain.Width
+            pnlGift.Height = pnlMain.Height
 
             Call Scalling(GiftImage)
             Call Image_Paint()
@@ -524,9 +524,6 @@ Public Class frmList
     End Function
 
     Private Sub btnPanels_PreviewKeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PreviewKeyDownEventArgs)
-        Dim setting As AppSettings = clsSettings
-
-
         Dim Idx As Integer
         Dim ColRowCount As Integer
 

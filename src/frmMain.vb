@@ -399,8 +399,7 @@ Public Class frmMain
                 'もう一度表示するか新郎新婦一覧の項目があるその数かどうか判定し
                 'その場合は新郎等の写真を選択し、もう一度表示するか表示した場合は Showed をtrueに
                 If .ShowedCount = .GroomShowIndex Then
-                    ShowedItem = .Items.Count - 1
-                    For ShowedItem = ShowedItem To 0 Step -1
+                    For ShowedItem = .Items.Count - 1 To 0 Step -1
                         If .Item(ShowedItem).FileName = clsSettings.GroomPicture Then
                             Exit For
                         End If
@@ -413,8 +412,7 @@ Public Class frmMain
                     End If
 
                 ElseIf .ShowedCount = .BrideShowIndex Then
-                    ShowedItem = .Items.Count - 1
-                    For ShowedItem = ShowedItem To 0 Step -1
+                    For ShowedItem = .Items.Count - 1 To 0 Step -1
                         If .Item(ShowedItem).FileName = clsSettings.BridePicture Then
                             Exit For
                         End If
@@ -608,8 +606,8 @@ Public Class frmMain
         Else
             ' Without Zoom the image keeps its size. A larger image gets a negative X when
             ' centered and is clipped.
-            Rect.Width = CInt(img.Width)
-            Rect.Height = CInt(img.Height)
+            Rect.Width = img.Width
+            Rect.Height = img.Height
 
         End If
 
