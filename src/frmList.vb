@@ -336,7 +336,7 @@ Public Class frmList
         Dim btn As Button
         Dim btnIndex As Integer
 
-        Dim url As String
+        Dim fileName As String
 
         Dim gr As Graphics
 
@@ -346,7 +346,7 @@ Public Class frmList
         ' Every tile is named "btnPanel" plus its index, and the index is read back from character
         ' 8 on, so the prefix must stay exactly eight characters long.
         btnIndex = Convert.ToInt32(btn.Name.Substring(8))
-        url = frmMain.pctList(frmMain.pctList.ShowedList(btnIndex)).FileName
+        fileName = frmMain.pctList(frmMain.pctList.ShowedList(btnIndex)).FileName
 
         gr = pictGift.CreateGraphics
         gr.Clear(pictGift.BackColor)
@@ -355,7 +355,7 @@ Public Class frmList
         pnlGift.Size = btn.Size
         pnlGift.Location = btn.Location
 
-        Call Image_Set(url)
+        Call Image_Set(fileName)
         GiftName = ""
 
         If clsSettings.Effect Then
@@ -387,7 +387,7 @@ Public Class frmList
             pnlGift.Visible = True
         End If
 
-        GiftName = IO.Path.GetFileNameWithoutExtension(url)
+        GiftName = IO.Path.GetFileNameWithoutExtension(fileName)
 
         ' After a tile is opened it keeps the prize image and name, so it stays revealed in the
         ' grid.

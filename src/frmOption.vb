@@ -26,7 +26,7 @@ Public Class frmOption
         Me.Text = My.Application.Info.Title & " - オプション"
 
         Dim SoundFolder, SoundFile As String
-        Dim SoundFillArray() As String
+        Dim SoundFileArray() As String
 
         With clsSettings
             Me.txtFolder.Text = .PictureFolder
@@ -84,8 +84,8 @@ Public Class frmOption
             If Not System.IO.Directory.Exists(SoundFolder) Then System.IO.Directory.CreateDirectory(SoundFolder)
             ' Only file names are listed. The OK handler and the previews rebuild the full path
             ' from this folder.
-            SoundFillArray = System.IO.Directory.GetFiles(SoundFolder, "*.wav")
-            For Each SoundFile In SoundFillArray
+            SoundFileArray = System.IO.Directory.GetFiles(SoundFolder, "*.wav")
+            For Each SoundFile In SoundFileArray
                 SoundFile = System.IO.Path.GetFileName(SoundFile)
                 Me.cmbShuffleSound.Items.Add(SoundFile)
                 Me.cmbFinishSound.Items.Add(SoundFile)
@@ -274,7 +274,7 @@ Public Class frmOption
         PlayDemoSound(System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.Location) & "\sound\" & Me.cmbSlipSound.SelectedItem.ToString, Me.btnSlipSound)
     End Sub
 
-    Private Sub PlayDemoSound(ByVal wavFile As String, ByRef buttonName As Button)
+    Private Sub PlayDemoSound(ByVal wavFile As String, ByRef soundButton As Button)
         ' Capacity 20 leaves room for the mode word MCI writes back, e.g. the 7 characters of
         ' "playing".
         Dim status As New StringBuilder(" ", 20)
@@ -285,9 +285,9 @@ Public Class frmOption
         mciSendString("status " & aliasName & " mode", status, status.Capacity, IntPtr.Zero)
         If status.ToString = "playing" Then
             mciSendString("close " & aliasName, Nothing, 0, IntPtr.Zero)
-            buttonName.Image = My.Resources.play_g
+            soundButton.Image = My.Resources.play_g
         Else
-            buttonName.Image = My.Resources.stop_g
+            soundButton.Image = My.Resources.stop_g
             Try
                 ' The path is quoted so folder or file names with spaces reach MCI as one
                 ' argument.
@@ -306,7 +306,7 @@ Public Class frmOption
             Finally
                 ' Closing here frees the alias so the next preview can open it again.
                 mciSendString("close " & aliasName, Nothing, 0, IntPtr.Zero)
-                buttonName.Image = My.Resources.play_g
+                soundButton.Image = My.Resources.play_g
             End Try
         End If
     End Sub
