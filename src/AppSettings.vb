@@ -169,7 +169,7 @@ Public Class AppSettings
             Dim myStreamWriter As New StreamWriter(FileName, False, System.Text.Encoding.UTF8)
 
             Try
-                'Create an XmlSerializer for the ApplicationSettings type.
+                'Create an XmlSerializer for the AppSettings type.
                 Dim mySerializer As New XmlSerializer(GetType(AppSettings))
 
                 ' Serialize this instance of the AppSettings class to 
@@ -205,7 +205,7 @@ Public Class AppSettings
             Dim myStreamReader As New StreamReader(FileName)
 
             Try
-                'Create an XmlSerializer for the ApplicationSettings type.
+                'Create an XmlSerializer for the AppSettings type.
                 Dim mySerializer As New XmlSerializer(GetType(AppSettings))
 
                 ' On failure obj is left unchanged; values missing from the file take the new
